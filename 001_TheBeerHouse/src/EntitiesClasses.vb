@@ -4,6 +4,9 @@ Imports System.Data.Objects.DataClasses
 Imports System.Data.Common.DbDataRecord
 Imports System.Runtime.Serialization
 Imports System.Xml.Serialization
+<Assembly: EdmSchema()> 
+<Assembly: EdmRelationship("EntitiesModel", "FK_tbh_Event_Subscriber_tbh_Event", "tbh_Event", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.One, GetType([Event]), "Event_Subscriber", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.Many, GetType(Event_Subscriber))> 
+<Assembly: EdmRelationship("EntitiesModel", "FK_tbh_Event_tbh_Event_Type", "tbh_Event_Type", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.One, GetType(tbh_Event_Type), "tbh_Event", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.Many, GetType([Event]))> 
 ''' <Summary>
 ''' There are no comments for [EntitiesModel][Event_Subscriber] in the schema.
 ''' 
@@ -410,5 +413,31 @@ Public Class tbh_Event_Type
             End If
         End Set
     End Property
+#End Region
+End Class
+''' <Summary>
+''' There are no comments for [EntitiesModel][Event] in the schema.
+''' 
+''' </Summary>
+<EdmEntityType(Name:="Event", NamespaceName:="EntitiesModel"), Serializable(), DataContract(IsReference:=true)> _
+Public Class [Event]
+    Inherits EntityObject
+#Region "Primitive Properties"
+    ''' <Summary>
+    ''' There are no comments for Property EventId in the schema.
+    ''' 
+    ''' </Summary>
+    <EdmScalarProperty(EntityKeyProperty:=true, IsNullable:=false), DataMember()> _
+    Public Property EventId() As Global.System.Int32
+        Get
+            Return Me._EventId
+        End Get
+        Set(ByVal value As Global.System.Int32)
+            Me.ReportPropertyChanging("EventId")
+            Me._EventId = StructuralObject.SetValidValue(value)
+            Me.ReportPropertyChanged("EventId")
+        End Set
+    End Property
+    Private _EventId As Global.System.Int32
 #End Region
 End Class
