@@ -1,7 +1,7 @@
 ' Stand-in for the SQL Server database that would hold the site's profiles: keeps each user's
 ' serialized profile values in the SQLite file App_Data/Profiles.sqlite under the web root, one row
-' a value. Only what the sign-in migration reaches works: load, save and delete by user name or
-' anonymous id.
+' a value; a provider-specific value (as a plain String property is) is kept as it is. Only what
+' the sign-in migration reaches works: load, save and delete by user name or anonymous id.
 Imports System.Configuration
 Imports System.IO
 Imports System.Web
@@ -23,7 +23,11 @@ Public Class SqliteProfileProvider
                 While reader.Read()
                     Dim value As SettingsPropertyValue = values(reader.GetString(0))
                     If value IsNot Nothing AndAlso Not reader.IsDBNull(1) Then
-                        value.SerializedValue = reader.GetValue(1)
+                        If value.Property.SerializeAs = SettingsSerializeAs.ProviderSpecific Then
+                            value.PropertyValue = reader.GetValue(1)
+                        Else
+                            value.SerializedValue = reader.GetValue(1)
+                        End If
                         value.IsDirty = False
                     End If
                 End While
@@ -35,7 +39,7 @@ Public Class SqliteProfileProvider
     Public Overrides Sub SetPropertyValues(ByVal context As SettingsContext, ByVal collection As SettingsPropertyValueCollection)
         Using connection As SqliteConnection = Open()
             For Each value As SettingsPropertyValue In collection
-                Using command As SqliteCommand = NewCommand(connection, "INSERT OR REPLACE INTO Profiles (UserName, Name, Value) VALUES (@UserName, @Name, @Value)", context("UserName"), value.Name, value.SerializedValue)
+                Using command As SqliteCommand = NewCommand(connection, "INSERT OR REPLACE INTO Profiles (UserName, Name, Value) VALUES (@UserName, @Name, @Value)", context("UserName"), value.Name, If(value.Property.SerializeAs = SettingsSerializeAs.ProviderSpecific, value.PropertyValue, value.SerializedValue))
                     command.ExecuteNonQuery()
                 End Using
             Next
