@@ -3,9 +3,8 @@
 ' - Mono creates the profile classes by name from the App_Code assembly it generates at start; this
 '   points it at the assembly that holds the site's own ProfileCommon instead.
 ' - Mono raises MigrateAnonymous only for an anonymous cookie that carries an Expires date, which a
-'   browser never sends; this gives the cookie of a signed-in request the date it was issued with.
+'   browser never sends; this gives the cookie of a signed-in request one, a cookie timeout from now.
 Imports System.Reflection
-Imports System.Web
 Imports System.Web.Configuration
 
 Public Class MonoProfileModule

@@ -2,10 +2,6 @@
 ' serialized profile values in the SQLite file App_Data/Profiles.sqlite under the web root, one row
 ' a value; a provider-specific value (as a plain String property is) is kept as it is. Only what
 ' the sign-in migration reaches works: load, save and delete by user name or anonymous id.
-Imports System.Configuration
-Imports System.IO
-Imports System.Web
-Imports System.Web.Profile
 Imports Mono.Data.Sqlite
 
 Public Class SqliteProfileProvider

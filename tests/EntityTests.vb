@@ -1,5 +1,4 @@
 Imports System.Data.Objects.DataClasses
-Imports Xunit
 
 Public Class EntityTests
     Private Shared Function NewSubscriber() As Event_Subscriber

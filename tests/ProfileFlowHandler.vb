@@ -1,4 +1,3 @@
-Imports System.Web
 Imports System.Web.Profile
 Imports System.Web.Security
 Imports TheBeerHouse.BLL.Store

@@ -1,8 +1,6 @@
-Imports System.IO
 Imports System.Net
 Imports System.Net.Http
 Imports System.Net.Sockets
-Imports Xunit
 
 ' Serves the built site the README's way, with ProfileFlowHandler at /flow.ashx, on a free port.
 Public Class ProfileMigrationTests

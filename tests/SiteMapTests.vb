@@ -1,5 +1,4 @@
 Imports System.Globalization
-Imports Xunit
 
 Public Class SiteMapTests
     <Fact>

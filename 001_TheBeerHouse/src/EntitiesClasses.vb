@@ -4,9 +4,9 @@ Imports System.Data.Objects.DataClasses
 Imports System.Data.Common.DbDataRecord
 Imports System.Runtime.Serialization
 Imports System.Xml.Serialization
-<Assembly: EdmSchema()> 
-<Assembly: EdmRelationship("EntitiesModel", "FK_tbh_Event_Subscriber_tbh_Event", "tbh_Event", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.One, GetType([Event]), "Event_Subscriber", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.Many, GetType(Event_Subscriber))> 
-<Assembly: EdmRelationship("EntitiesModel", "FK_tbh_Event_tbh_Event_Type", "tbh_Event_Type", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.One, GetType(tbh_Event_Type), "tbh_Event", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.Many, GetType([Event]))> 
+<Assembly: EdmSchema()>
+<Assembly: EdmRelationship("EntitiesModel", "FK_tbh_Event_Subscriber_tbh_Event", "tbh_Event", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.One, GetType([Event]), "Event_Subscriber", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.Many, GetType(Event_Subscriber))>
+<Assembly: EdmRelationship("EntitiesModel", "FK_tbh_Event_tbh_Event_Type", "tbh_Event_Type", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.One, GetType(tbh_Event_Type), "tbh_Event", Global.System.Data.Metadata.Edm.RelationshipMultiplicity.Many, GetType([Event]))>
 ''' <Summary>
 ''' There are no comments for [EntitiesModel][Event_Subscriber] in the schema.
 ''' 

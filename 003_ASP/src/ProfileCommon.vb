@@ -1,5 +1,3 @@
-Imports System.Web.Profile
-
 ' The profile class that ASP.NET generates from the <profile> section of Web.config and that a
 ' precompiled site carries compiled.
 Public Class ProfileCommon
