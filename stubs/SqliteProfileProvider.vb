@@ -54,14 +54,22 @@ Public Class SqliteProfileProvider
         Return deleted
     End Function
 
-    Private Shared Function Open() As SqliteConnection
+    ' Creates the file and its table once, when the site loads the provider.
+    Public Overrides Sub Initialize(ByVal name As String, ByVal config As Collections.Specialized.NameValueCollection)
+        MyBase.Initialize(name, config)
         Dim folder As String = Path.Combine(HttpRuntime.AppDomainAppPath, "App_Data")
         Directory.CreateDirectory(folder)
-        Dim connection As New SqliteConnection("Data Source=" & Path.Combine(folder, "Profiles.sqlite"))
-        connection.Open()
-        Using command As SqliteCommand = NewCommand(connection, "CREATE TABLE IF NOT EXISTS Profiles (UserName TEXT NOT NULL, Name TEXT NOT NULL, Value, PRIMARY KEY (UserName, Name))")
+        connectionString = "Data Source=" & Path.Combine(folder, "Profiles.sqlite")
+        Using connection As SqliteConnection = Open(), command As SqliteCommand = NewCommand(connection, "CREATE TABLE IF NOT EXISTS Profiles (UserName TEXT NOT NULL, Name TEXT NOT NULL, Value, PRIMARY KEY (UserName, Name))")
             command.ExecuteNonQuery()
         End Using
+    End Sub
+
+    Private connectionString As String
+
+    Private Function Open() As SqliteConnection
+        Dim connection As New SqliteConnection(connectionString)
+        connection.Open()
         Return connection
     End Function
 
