@@ -12,7 +12,7 @@ Public Class ProfileMigrationTests
 
     Public Sub New()
         Dim root As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
-        Dim built As String = Path.Combine(root, "003_ASP", "src")
+        Dim built As String = Path.Combine(root, "ASP", "src")
         Directory.CreateDirectory(Path.Combine(webRoot, "bin"))
         For Each name As String In {"Web.config", "PrecompiledApp.config"}
             File.Copy(Path.Combine(built, name), Path.Combine(webRoot, name))
@@ -26,7 +26,7 @@ Public Class ProfileMigrationTests
         Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
         listener.Stop()
         site = "http://127.0.0.1:" & port & "/flow.ashx"
-        server = Process.Start(New ProcessStartInfo("bash", String.Format("""{0}"" {1} ""{2}""", Path.Combine(root, "003_ASP", "serve"), port, webRoot)) With {.UseShellExecute = False})
+        server = Process.Start(New ProcessStartInfo("bash", String.Format("""{0}"" {1} ""{2}""", Path.Combine(root, "ASP", "serve"), port, webRoot)) With {.UseShellExecute = False})
         Dim probe As New HttpClient()
         For attempt As Integer = 1 To 120
             Try
